@@ -28,6 +28,16 @@ Public Class FormPB
         Me.Close()
     End Sub
 
+    Private Sub FormPB_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        ' Closing the dialog stops the scan after the current contact. Mono destroys the dialog's
+        ' window once it closes, and a later update would then fail, so the scan's last updates come
+        ' first.
+        Plugin.OperationCancelled = True
+        Do While lblResultCount.Text = ""
+            Application.DoEvents()
+        Loop
+    End Sub
+
     Public Delegate Sub AddIDDel(ByVal ID As Guid)
 
 

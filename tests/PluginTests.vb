@@ -147,23 +147,25 @@ Public Class PluginTests
 
     <Fact>
     Public Sub CancelStopsTheScanAfterTheCurrentContact()
-        Dim first = Contact("First"), third = Contact("Third"), progress As Integer
-        Dim item As ToolStripItem = LogOn("ContactList", first, Contact("Second"), third)
+        Dim first = Contact("First"), second = Contact("Second"), progress As Integer, found As String = Nothing
+        Dim item As ToolStripItem = LogOn("ContactList", first, second, Contact("Third"))
         answer = Sub(f)
                      If TypeOf f Is frmInterface Then CType(Find(f, "btnOK"), Button).PerformClick()
                      If TypeOf f Is FormPB Then
+                         AddHandler Find(f, "lblResultCount").TextChanged, Sub() found = Find(f, "lblResultCount").Text
                          AddHandler Find(f, "lblContactCount").TextChanged,
                              Sub()
                                  If Find(f, "lblContactCount").Text <> "2 contact records scanned." Then Return
                                  progress = CType(Find(f, "pbHistory"), ProgressBar).Value
-                                 CType(Find(f, "btnCancel"), Button).PerformClick()
+                                 ' Pressed as the user would, once this update has let the scan go on.
+                                 f.BeginInvoke(New Action(AddressOf CType(Find(f, "btnCancel"), Button).PerformClick))
                              End Sub
                      End If
                  End Sub
         item.PerformClick()
         Assert.Equal(33, progress)
-        Assert.Contains(first, app.ApplicationState.CurrentContactList)
-        Assert.DoesNotContain(third, app.ApplicationState.CurrentContactList)
+        Assert.Equal("2 contacts found.", found)
+        Assert.Equal({first, second}, app.ApplicationState.CurrentContactList)
     End Sub
 
     <Fact>
