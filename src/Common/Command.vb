@@ -6,22 +6,21 @@ Namespace Common
     ''' </summary>
     Public Class Command
         Private ReadOnly itemName As String
-        Private ReadOnly iconFile As String
+        Private ReadOnly image As System.Drawing.Image
         Private ReadOnly handler As LaunchAddonSub
         Private ReadOnly items As New List(Of ToolStripMenuItem)
-
-        Public Sub New(ByVal name As String, ByVal iconFile As String, ByVal handler As LaunchAddonSub)
-            itemName = name
-            Me.iconFile = iconFile
-            Me.handler = handler
-        End Sub
 
         ''' <summary>
         ''' The icon file lies beside the add-on's assembly, where it was loaded from.
         ''' </summary>
+        Public Sub New(ByVal name As String, ByVal iconFile As String, ByVal handler As LaunchAddonSub)
+            itemName = name
+            image = New System.Drawing.Icon(IO.Path.Combine(IO.Path.GetDirectoryName(New Uri(GetType(Command).Assembly.CodeBase).LocalPath), iconFile)).ToBitmap()
+            Me.handler = handler
+        End Sub
+
         Public Sub AddMenuItem()
-            Dim icon As New System.Drawing.Icon(IO.Path.Combine(IO.Path.GetDirectoryName(New Uri(GetType(Command).Assembly.CodeBase).LocalPath), iconFile))
-            Dim item As New ToolStripMenuItem(itemName, icon.ToBitmap(), Sub(sender, e) handler(CType(sender, ToolStripMenuItem).Text))
+            Dim item As New ToolStripMenuItem(itemName, image, Sub(sender, e) handler(CType(sender, ToolStripMenuItem).Text))
             Plugin.ACTAPPL.ToolsMenu.DropDownItems.Add(item)
             items.Add(item)
         End Sub
