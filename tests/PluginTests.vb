@@ -145,8 +145,10 @@ Public Class PluginTests
         Assert.Equal({"Starting scan...", "0", "OK", "0 contacts found.", "There are no contacts in the current lookup who meet the lookup criteria"}, seen)
     End Sub
 
-    <Fact>
-    Public Sub CancelStopsTheScanAfterTheCurrentContact()
+    <Theory>
+    <InlineData("btnCancel")>
+    <InlineData("close box")>
+    Public Sub CancelStopsTheScanAfterTheCurrentContact(ByVal closedBy As String)
         Dim first = Contact("First"), second = Contact("Second"), progress As Integer, found As String = Nothing
         Dim item As ToolStripItem = LogOn("ContactList", first, second, Contact("Third"))
         answer = Sub(f)
@@ -158,7 +160,7 @@ Public Class PluginTests
                                  If Find(f, "lblContactCount").Text <> "2 contact records scanned." Then Return
                                  progress = CType(Find(f, "pbHistory"), ProgressBar).Value
                                  ' Pressed as the user would, once this update has let the scan go on.
-                                 f.BeginInvoke(New Action(AddressOf CType(Find(f, "btnCancel"), Button).PerformClick))
+                                 f.BeginInvoke(If(closedBy = "btnCancel", New Action(AddressOf CType(Find(f, "btnCancel"), Button).PerformClick), New Action(AddressOf f.Close)))
                              End Sub
                      End If
                  End Sub
