@@ -76,6 +76,7 @@ Class Plugin
         If NoCallScheduledLookup.Common.CurrentView.GetCurrentView = CurrentView.ViewType.ContactDetail OrElse CurrentView.GetCurrentView = Common.CurrentView.ViewType.ContactList Then
             Dim frm As New frmInterface
             frm.ShowDialog()
+            frm.Dispose()
         Else
             MessageBox.Show("This add-on may only be run from a contact view.", ThisAddon.Name)
         End If

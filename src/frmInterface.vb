@@ -20,6 +20,7 @@ Public Class frmInterface
         ' Blocks until the progress dialog closes, so the list below holds whatever the scan had
         ' collected by then.
         frm.ShowDialog()
+        frm.Dispose()
 
         Dim SourceList As Act.Framework.Contacts.ContactList = Plugin.ACTAPPL.ActFramework.Contacts.GetContactsByID(Nothing, Plugin.ContactIDsWithNoCallScheduled.ToArray)
 
