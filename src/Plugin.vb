@@ -19,7 +19,7 @@ Class Plugin
     Public Shared ACTFM As Act.Framework.ActFramework
     Private AddonCommandInterface As Command  'Command for present the interface
     ''' <summary>
-    ''' Set by the progress dialog's button and read by the scan loop after each contact. It is
+    ''' Set when the progress dialog closes and read by the scan loop after each contact. It is
     ''' reset each time a progress dialog loads.
     ''' </summary>
     Public Shared OperationCancelled As Boolean
