@@ -60,10 +60,10 @@ Public Class FormPB
         End If
     End Sub
 
-    Public Delegate Sub UpdatelblHistoryCountDel(ByVal value As String)
-    Public Sub UpdatelblHistoryCount(ByVal value As String)
+    Public Delegate Sub UpdatelblResultCountDel(ByVal value As String)
+    Public Sub UpdatelblResultCount(ByVal value As String)
         If lblResultCount.InvokeRequired Then
-            Dim d As New UpdatelblHistoryCountDel(AddressOf UpdatelblHistoryCount)
+            Dim d As New UpdatelblResultCountDel(AddressOf UpdatelblResultCount)
             lblResultCount.Invoke(d, New Object() {value})
         Else
             lblResultCount.Text = value

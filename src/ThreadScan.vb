@@ -53,7 +53,7 @@ Public Class ThreadScan
 
         ' Relabels the button so the same button dismisses the dialog once the scan ends.
         frm.UpdatebtnCancel("OK")
-        frm.UpdatelblHistoryCount(Plugin.ContactIDsWithNoCallScheduled.Count & " contacts found.")
+        frm.UpdatelblResultCount(Plugin.ContactIDsWithNoCallScheduled.Count & " contacts found.")
 
     End Sub
 
