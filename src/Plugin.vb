@@ -73,7 +73,7 @@ Class Plugin
     Public Sub ShowInterface(ByVal text As String)
         ' The scan reads the current contact list, so it runs only from a contact detail or list
         ' view.
-        If NoCallScheduledLookup.Common.CurrentView.GetCurrentView = CurrentView.ViewType.ContactDetail OrElse CurrentView.GetCurrentView = Common.CurrentView.ViewType.ContactList Then
+        If CurrentView.GetCurrentView = CurrentView.ViewType.ContactDetail OrElse CurrentView.GetCurrentView = CurrentView.ViewType.ContactList Then
             Dim frm As New frmInterface
             frm.ShowDialog()
             frm.Dispose()
