@@ -11,8 +11,7 @@ Public Class ThreadScan
     Public ContactList As ContactList
 
     Public Sub Go()
-        Dim ts As New ThreadStart(AddressOf Start)
-        scanThread = New Thread(ts)
+        scanThread = New Thread(AddressOf Start)
         scanThread.Start()
     End Sub
 
