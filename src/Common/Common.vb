@@ -1,6 +1,3 @@
-Imports System.Windows.Forms
-Imports NoCallScheduledLookup.Common
-
 Namespace Common
 
 #Region "Common classes"
